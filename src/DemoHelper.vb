@@ -61,6 +61,7 @@ Class DemoHelper
                       Environment.NewLine + "Others: " + numberOther.ToString(), "Result", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
     End If
+    openFileDialog.Dispose()
 
   End Sub
 
