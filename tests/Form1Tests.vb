@@ -4,6 +4,8 @@ Public Class Form1Tests
     ' cancels it where fileName is Nothing, and closes the "Result" message box.
     ' Returns what the demo wrote to the console.
     Private Shared Function ClickStartDemo(fileName As String) As String
+        ' Mono's file dialog starts on the desktop folder; where that is missing, Open only warns.
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         Dim output As New StringWriter()
         Console.SetOut(output)
         Using form As New WindowsFormsApplicationCSharp.Form1(), timer As New Timer() With {.Interval = 300}
